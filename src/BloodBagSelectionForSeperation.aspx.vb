@@ -3,7 +3,6 @@ Imports Cylaza.Sysatro.CAS.Domain
 Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Web.Script.Serialization
-Imports System.String
 
 Partial Class BloodBank_BloodBagSelectionForSeperation
     Inherits System.Web.UI.Page
