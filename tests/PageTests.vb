@@ -39,7 +39,7 @@ Public Class PageTests
         Assert.Contains("$('#DIV2').removeClass('disply');", html)
         Assert.Contains("id=""btnAddNew""", html)
         Assert.DoesNotContain("id=""btnSelectBag""", html)
-        Assert.Matches("<td>1001</td><td>S1</td><td>BL-1</td><td>WB-100</td><td>Platelets</td><td>CB-501</td><td>50</td><td>01/01/2027</td>", html)
+        Assert.Contains("<td>1001</td><td>S1</td><td>BL-1</td><td>WB-100</td><td>Platelets</td><td>CB-501</td><td>50</td><td>01/01/2027</td>", html)
         Assert.Contains("$('#LiTwo').addClass('active');", html)
         Assert.DoesNotContain("No data exists", html)
     End Sub
@@ -47,17 +47,15 @@ Public Class PageTests
     <Fact>
     Public Sub ViewComponentDetailsWarnsWhenThereAreNoComponents()
         TestData.AddBag("BL-1", "D1", "Asha Kumar", "WB-100")
-        Site.Open()
 
-        Assert.Contains("ShowError('Warning','No data exists ');", Site.PostBack("btnSelectBag", ""))
+        Assert.Contains("ShowError('Warning','No data exists ');", ViewComponentDetails())
     End Sub
 
     <Fact>
     Public Sub AddNewShowsTheStockListAgain()
         TestData.AddBag("BL-1", "D1", "Asha Kumar", "WB-100")
         TestData.AddComponent("1001", "BL-1", "Platelets", "CB-501")
-        Site.Open()
-        Site.PostBack("btnSelectBag", "")
+        ViewComponentDetails()
         Dim html As String = Site.PostBack("btnAddNew", "")
 
         Assert.Contains("SelectedDonorRowBL-1||D1", html)
@@ -72,8 +70,7 @@ Public Class PageTests
         TestData.AddBag("BL-1", "D1", "Asha Kumar", "WB-100")
         TestData.AddComponent("1001", "BL-1", "Platelets", "CB-501")
         TestData.AddComponent("1002", "BL-1", "Plasma", "CB-502")
-        Site.Open()
-        Site.PostBack("btnSelectBag", "")
+        ViewComponentDetails()
 
         Dim html As String = Site.PostBack("", "", "btnSearch", "Search", "txtComponentSearch", "PLATE")
         Assert.Contains("CB-501", html)
@@ -94,8 +91,7 @@ Public Class PageTests
         For i As Integer = 1 To 20
             TestData.AddComponent(CStr(1000 + i), "BL-1", "Plasma", "CB-" & (500 + i), If(i <= 17, "Tech A", "Tech B"))
         Next
-        Site.Open()
-        Site.PostBack("btnSelectBag", "")
+        ViewComponentDetails()
         Site.PostBack("", "", "btnSearch", "Search", "txtProcessedBySearch", "Tech A")
         Dim html As String = Site.PostBack("grdCampDetails", "Page$2")
 
@@ -134,9 +130,13 @@ Public Class PageTests
         Assert.Equal("{""d"":""{\""BloodGroup\"":true,\""Rhfactor\"":false}""}", Site.CallPageMethod("CheckBloodGroup", "{""DonorID"":""D2""}"))
     End Sub
 
-    Private Function ClickFirstEdit() As String
+    Private Function ViewComponentDetails() As String
         Site.Open()
-        Dim button As String = Regex.Match(Site.PostBack("btnSelectBag", ""), "name=""(grdCampDetails\$ctl\d+\$imgEdit)""").Groups(1).Value
+        Return Site.PostBack("btnSelectBag", "")
+    End Function
+
+    Private Function ClickFirstEdit() As String
+        Dim button As String = Regex.Match(ViewComponentDetails(), "name=""(grdCampDetails\$ctl\d+\$imgEdit)""").Groups(1).Value
         Return Site.PostBack("", "", button & ".x", "8", button & ".y", "8")
     End Function
 End Class
