@@ -9,6 +9,9 @@ Namespace Cylaza.Sysatro.CAS
     ''' </summary>
     Public Class BloodBankBLL
 
+        ''' <summary>The blood group as shown and searched: the group, then the Rh factor (A+).</summary>
+        Private Const BloodGroupColumn As String = "concat(d.blood_group, d.rh_factor)"
+
         Private Shared ReadOnly Property ConnectionString() As String
             Get
                 Return ConfigurationManager.ConnectionStrings("BloodBank").ConnectionString
@@ -23,7 +26,7 @@ Namespace Cylaza.Sysatro.CAS
             Dim sql As String = "SELECT b.bleeding_code AS ""BleedingRefernceCode"", b.donor_id AS ""DonorID"", " &
                 "to_char(b.bleeded_date, 'DD/MM/YYYY') AS ""BleededDate"", b.screening_code AS ""ScreeningReferenceCode"", " &
                 "to_char(b.screened_date, 'DD/MM/YYYY') AS ""ScreenedDate"", d.donor_name AS ""DonorName"", " &
-                "d.donor_type AS ""DonorType"", d.gender AS ""Gender"", concat(d.blood_group, d.rh_factor) AS ""BloodGroup"", " &
+                "d.donor_type AS ""DonorType"", d.gender AS ""Gender"", " & BloodGroupColumn & " AS ""BloodGroup"", " &
                 "b.whole_blood_bag_no AS ""WholeBloodBagNo"", b.blood_volume AS ""BloodVolumeInBag"", " &
                 "b.approved_doctor AS ""BleedingApprovedDoctor"", b.specialization AS ""Specilization"", " &
                 "b.department AS ""Department"", b.lab_technician AS ""LabTechnician"", b.rack AS ""Rack"" " &
@@ -34,7 +37,7 @@ Namespace Cylaza.Sysatro.CAS
             Return Fill(sql, "b.bleeded_date, b.bleeding_code", HoCode,
                 "b.bleeding_code", BleedingCode, "b.screening_code", ScreeningCode, "b.donor_id", DonorID,
                 "d.donor_name", DonorName, "d.donor_type", DonorType, "d.gender", Gender,
-                "concat(d.blood_group, d.rh_factor)", BloodGroup, "b.whole_blood_bag_no", WholeBloodBagNo, "b.rack", Rack)
+                BloodGroupColumn, BloodGroup, "b.whole_blood_bag_no", WholeBloodBagNo, "b.rack", Rack)
         End Function
 
         ''' <summary>The components separated from the bled bags, for the component grid.</summary>
@@ -47,7 +50,7 @@ Namespace Cylaza.Sysatro.CAS
                 "FROM components c JOIN bleedings b ON b.bleeding_code = c.bleeding_code " &
                 "JOIN donors d ON d.donor_id = b.donor_id WHERE TRUE"
             Return Fill(sql, "c.component_code", HoCode,
-                "c.process_code", ProcessCode, "c.bleeding_code", BleedCode, "concat(d.blood_group, d.rh_factor)", BloodGroup,
+                "c.process_code", ProcessCode, "c.bleeding_code", BleedCode, BloodGroupColumn, BloodGroup,
                 "b.whole_blood_bag_no", WholeBloodBagNo, "c.component", Component, "c.component_bag_no", ComponentBagNo,
                 "c.processed_by", ProcessedBy)
         End Function
