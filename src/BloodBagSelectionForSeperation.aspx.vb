@@ -148,6 +148,8 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             ' keeps the active filters.
             grdCampDetails.DataSource = RTNgridData()
             grdCampDetails.DataBind()
+            RunScript("$('#LiOne').removeClass('active');$('#LiTwo').addClass('active');", True)
+            RunScript("$('#tab_5_contents').removeClass('tab_contents_active');$('#tab_grid_contents').addClass('tab_contents_active');", True)
 
         Catch ex As Exception
             Dim objEx As New GenFunction

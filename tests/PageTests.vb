@@ -99,6 +99,7 @@ Public Class PageTests
         Assert.Contains("CB-516", html)
         Assert.Contains("CB-517", html)
         Assert.DoesNotContain("Tech B", html)
+        Assert.Contains("$('#LiTwo').addClass('active');", html)
     End Sub
 
     <Fact>
