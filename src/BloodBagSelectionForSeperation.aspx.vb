@@ -175,6 +175,7 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
                 ' the error is logged and no edit script is sent.
                 BloodBagNo = ProcessCode.Split("-")(1).ToString
                 RunScript("LoadEditTargetPage('" & Val(e.CommandArgument) & "', '" & row.Cells(2).Text.Trim() & "', '" & row.Cells(4).Text.Trim() & "','" & BloodBagNo & "')", True)
+                RunScript("$('#DIV2').removeClass('disply')", True)
                 RunScript("$('#LiOne').removeClass('active');$('#LiTwo').addClass('active');", True)
                 RunScript("$('#tab_5_contents').removeClass('tab_contents_active');$('#tab_grid_contents').addClass('tab_contents_active');", True)
             End If

@@ -107,7 +107,11 @@ Public Class PageTests
         TestData.AddBag("BL-1", "D1", "Asha Kumar", "WB-100")
         TestData.AddComponent("1001", "BL-1", "Platelets", "CB-501")
 
-        Assert.Contains("LoadEditTargetPage('1001', 'BL-1', 'Platelets','501')", ClickFirstEdit())
+        Dim html As String = ClickFirstEdit()
+        Assert.Contains("LoadEditTargetPage('1001', 'BL-1', 'Platelets','501')", html)
+        Assert.Contains("$('#DIV2').removeClass('disply')", html)
+        ' Back closes the frame in the browser: a postback would render the page without the grid.
+        Assert.Matches("on\('click', '#btnCloseImgUpload', function \(\) \{[^}]*\$\('#divPhotoCapture'\)\.hide\(\)[^}]*return false;", html)
     End Sub
 
     <Fact>
