@@ -82,7 +82,8 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             btnSelectBag.Visible = True
             InitializeContents()
         Catch ex As Exception
-
+            Dim objEx As New GenFunction
+            objEx.AddToLogFile("Method : " + System.Reflection.MethodBase.GetCurrentMethod().Name + " , Exception: " + ex.Message + " Exception Path : " + HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     Public Sub InitializeContents()
