@@ -161,8 +161,8 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
 
     Protected Sub grdCampDetails_RowCommand(sender As Object, e As GridViewCommandEventArgs) Handles grdCampDetails.RowCommand
         Try
-            ' Val gives 0 for a non-numeric argument, so only a positive numeric row id opens the
-            ' edit page.
+            ' Val gives 0 for a non-numeric argument, so only a positive numeric process code opens
+            ' the edit page.
             If e.CommandName = "EditItem" AndAlso Val(e.CommandArgument) > 0 Then
                 Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Control).NamingContainer, GridViewRow)
                 Dim Index As Integer = row.RowIndex
@@ -171,9 +171,9 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
                 ' Cells 2, 4 and 5 are read by position, so reordering the grid columns changes
                 ' what is passed to LoadEditTargetPage.
                 ProcessCode = row.Cells(5).Text.Trim()
-                ' The process code must contain a hyphen, and the part after the first one is used
-                ' as the bag number, so "P-123" gives "123". Without a hyphen the index throws,
-                ' the error is logged and no edit script is sent.
+                ' Cell 5, the component bag number, must contain a hyphen, and the part after the
+                ' first one (up to any second) is used as the bag number, so "CB-123" gives "123".
+                ' Without a hyphen the index throws, the error is logged and no edit script is sent.
                 BloodBagNo = ProcessCode.Split("-")(1).ToString
                 RunScript("LoadEditTargetPage('" & Val(e.CommandArgument) & "', '" & row.Cells(2).Text.Trim() & "', '" & row.Cells(4).Text.Trim() & "','" & BloodBagNo & "')", True)
                 RunScript("$('#DIV2').removeClass('disply')", True)
