@@ -1111,7 +1111,7 @@ Public Class bloodbank_bloodbagselectionforseperation_aspx
         ' asynchronous postback through it re-renders all of them together.
         __ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf Me.__BuildControl__control9))
         __ctrl.ID = "UPDpanel"
-        If TypeOf CObj(__ctrl) Is IAttributeAccessor Then CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
+        If TypeOf __ctrl Is IAttributeAccessor Then CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%; height: 100%; box-sizing: border-box;")
         Me.__BuildControl__control48(__ctrl.Triggers)
         Return __ctrl
     End Function
