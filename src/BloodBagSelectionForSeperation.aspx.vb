@@ -31,7 +31,6 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
         Try
             Dim lobjPRCommon As BloodBankBLL = New BloodBankBLL
             Dim PRListCbnd As DataTable
-            PRListCbnd = New DataTable
             'pass true if need only records waiting for star
             'pass empty in param if dont need to apply any conditions.
             PRListCbnd = lobjPRCommon.GetBleededDonorsDetails(False, "", "", "", "", "", "", "", "", "", Trim(Session("HoCode")))
@@ -141,7 +140,6 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             grdCampDetails.PageIndex = e.NewPageIndex
             PRLeftDiv.Visible = False
             RunScript("$('#DIV2').removeClass('disply')", True)
-            Dim lobjBloodBankBLL As BloodBankBLL = New BloodBankBLL
             If Val(hidHeight.Value) > 1 Then
                 grdCampDetails.PageSize = Val(hidHeight.Value)
             End If
@@ -165,7 +163,6 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             ' the edit page.
             If e.CommandName = "EditItem" AndAlso Val(e.CommandArgument) > 0 Then
                 Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Control).NamingContainer, GridViewRow)
-                Dim Index As Integer = row.RowIndex
                 Dim ProcessCode As String
                 Dim BloodBagNo As String
                 ' Cells 2, 4 and 5 are read by position, so reordering the grid columns changes
@@ -174,7 +171,7 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
                 ' Cell 5, the component bag number, must contain a hyphen, and the part after the
                 ' first one (up to any second) is used as the bag number, so "CB-123" gives "123".
                 ' Without a hyphen the index throws, the error is logged and no edit script is sent.
-                BloodBagNo = ProcessCode.Split("-")(1).ToString
+                BloodBagNo = ProcessCode.Split("-")(1)
                 RunScript("LoadEditTargetPage('" & Val(e.CommandArgument) & "', '" & row.Cells(2).Text.Trim() & "', '" & row.Cells(4).Text.Trim() & "','" & BloodBagNo & "')", True)
                 RunScript("$('#DIV2').removeClass('disply')", True)
                 RunScript("$('#LiOne').removeClass('active');$('#LiTwo').addClass('active');", True)
@@ -217,7 +214,7 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             Dim SComponentBloodBag As String = ""
             Dim SProcessedBy As String = ""
 
-            Dim dtblGetData As DataTable = New DataTable
+            Dim dtblGetData As DataTable
             If (txtProcessCodeSearch.Value.Length > 0) Then
                 SProcessCode = txtProcessCodeSearch.Value
             End If
@@ -285,7 +282,6 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
         BloodGroupRh.Add("BloodGroup", lobjBloodBankBLL.CheckIfBloodGroupUpdated(DonorID))
         BloodGroupRh.Add("Rhfactor", lobjBloodBankBLL.CheckIfRhUpdated(DonorID))
 
-        Dim objEx As New GenFunction
         Dim js As New JavaScriptSerializer()
         Dim output As String = js.Serialize(BloodGroupRh)
 
