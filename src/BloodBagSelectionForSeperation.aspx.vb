@@ -29,20 +29,20 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
 
     Public Sub InitializeRPTcontainerApproved()
         Try
-            Dim lobjPRCommon As BloodBankBLL = New BloodBankBLL
-            Dim PRListCbnd As DataTable
+            Dim lobjBloodBankBLL As BloodBankBLL = New BloodBankBLL
+            Dim dtblBloodBagStock As DataTable
             'pass true if need only records waiting for star
             'pass empty in param if dont need to apply any conditions.
-            PRListCbnd = lobjPRCommon.GetBleededDonorsDetails(False, "", "", "", "", "", "", "", "", "", Trim(Session("HoCode")))
-            If PRListCbnd.Rows.Count > 0 Then
+            dtblBloodBagStock = lobjBloodBankBLL.GetBleededDonorsDetails(False, "", "", "", "", "", "", "", "", "", Trim(Session("HoCode")))
+            If dtblBloodBagStock.Rows.Count > 0 Then
                 Dim slno As Integer
                 ' Adds a 1-based serial number as the first column, so three rows are numbered 1,
                 ' 2 and 3.
-                PRListCbnd.Columns.Add("SLNO").SetOrdinal(0)
-                For slno = 0 To PRListCbnd.Rows.Count - 1
-                    PRListCbnd.Rows(slno).Item("SLNO") = slno + 1
+                dtblBloodBagStock.Columns.Add("SLNO").SetOrdinal(0)
+                For slno = 0 To dtblBloodBagStock.Rows.Count - 1
+                    dtblBloodBagStock.Rows(slno).Item("SLNO") = slno + 1
                 Next
-                rptBloodBagStock.DataSource = PRListCbnd
+                rptBloodBagStock.DataSource = dtblBloodBagStock
                 rptBloodBagStock.DataBind()
                 RunScript("SetDatatable();", True)
             Else
@@ -163,15 +163,15 @@ Partial Class BloodBank_BloodBagSelectionForSeperation
             ' the edit page.
             If e.CommandName = "EditItem" AndAlso Val(e.CommandArgument) > 0 Then
                 Dim row As GridViewRow = DirectCast(DirectCast(e.CommandSource, Control).NamingContainer, GridViewRow)
-                Dim ProcessCode As String
+                Dim ComponentBagNo As String
                 Dim BloodBagNo As String
                 ' Cells 2, 4 and 5 are read by position, so reordering the grid columns changes
                 ' what is passed to LoadEditTargetPage.
-                ProcessCode = row.Cells(5).Text.Trim()
+                ComponentBagNo = row.Cells(5).Text.Trim()
                 ' Cell 5, the component bag number, must contain a hyphen, and the part after the
                 ' first one (up to any second) is used as the bag number, so "CB-123" gives "123".
                 ' Without a hyphen the index throws, the error is logged and no edit script is sent.
-                BloodBagNo = ProcessCode.Split("-")(1)
+                BloodBagNo = ComponentBagNo.Split("-")(1)
                 RunScript("LoadEditTargetPage('" & Val(e.CommandArgument) & "', '" & row.Cells(2).Text.Trim() & "', '" & row.Cells(4).Text.Trim() & "','" & BloodBagNo & "')", True)
                 RunScript("$('#DIV2').removeClass('disply')", True)
                 RunScript("$('#LiOne').removeClass('active');$('#LiTwo').addClass('active');", True)
